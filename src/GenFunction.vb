@@ -6,10 +6,11 @@ Public Class GenFunction
 
     Public Sub RunScript(ByVal page As Page, ByVal script As String, ByVal isStartupScript As Boolean)
         Dim key As String = Guid.NewGuid().ToString()
+        Dim block As String = "<script type=""text/javascript"">" & script & "</script>"
         If isStartupScript Then
-            ScriptManager.RegisterStartupScript(page, page.GetType(), key, script, True)
+            ScriptManager.RegisterStartupScript(page, page.GetType(), key, block, False)
         Else
-            ScriptManager.RegisterClientScriptBlock(page, page.GetType(), key, script, True)
+            ScriptManager.RegisterClientScriptBlock(page, page.GetType(), key, block, False)
         End If
     End Sub
 

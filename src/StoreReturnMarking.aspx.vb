@@ -70,7 +70,7 @@ Public Class PharmacyStore_StoreReturnMarking
                 Me.rptReturns.DataBind()
                 Me.plhreturns.Controls.Clear()
 
-                _genFn.RunScript(Me, "CheckBoxValueCheckedCheck() $('input[id*=btnSave]').attr('disabled','disabled')", True)
+                _genFn.RunScript(Me, "CheckBoxValueCheckedCheck(); $('input[id*=btnSave]').attr('disabled','disabled')", True)
             End If
 
             Dim objInvobll As New Cylaza.Mediware.CAS.Domain.PharmacyStoreBLL

@@ -7,6 +7,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class pharmacystore_storereturnmarking_aspx
         Inherits Global.PharmacyStore_StoreReturnMarking
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
 
@@ -46,13 +47,13 @@ Namespace ASP
         End Sub
 
         Private Sub __RenderContent1(ByVal __w As HtmlTextWriter, ByVal parameterContainer As Control)
-            Me.WriteUTF8ResourceString(__w, 0, 9010, True)
+            Me.WriteUTF8ResourceString(__w, 0, 490, True)
             __w.Write(DateTime.Today.ToString("dd MMM yyyy"))
             __w.Write("');" & vbCrLf & vbCrLf & "            $('#txtSelectedDate').val('")
             __w.Write(DateTime.Today.ToString("dd/MM/yyyy"))
-            Me.WriteUTF8ResourceString(__w, 9010, 5118, True)
+            Me.WriteUTF8ResourceString(__w, 490, 45, True)
             __w.Write(Session("StoreCounter"))
-            Me.WriteUTF8ResourceString(__w, 14128, 19071, True)
+            Me.WriteUTF8ResourceString(__w, 535, 1929, True)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -189,10 +190,10 @@ Namespace ASP
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control3(ByVal __ctrl As Control)
             Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(33199, 1744, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2464, 1081, True))
             Dim checkAll As HtmlInputCheckBox = Me.__BuildControl__control4()
             parser.AddParsedSubObject(checkAll)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(34943, 279, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3545, 218, True))
         End Sub
 
         <DebuggerNonUserCode()>
@@ -349,7 +350,7 @@ Namespace ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
             Dim loadingDiv As HtmlGenericControl = Me.__BuildControlLoadDiv()
             parser.AddParsedSubObject(loadingDiv)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(35222, 1615, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3763, 1420, True))
             Dim tableContentDiv As HtmlGenericControl = Me.__BuildControldivRightTableContent()
             parser.AddParsedSubObject(tableContentDiv)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
@@ -379,7 +380,7 @@ Namespace ASP
             CType(ctrl, IAttributeAccessor).SetAttribute("class", "LGBorder LGShadow")
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "position: fixed; bottom: 8px; background-color: #f1f1f1; width: 100%; height: 48px; padding: 8px; text-align: right; word-spacing: 7px; box-sizing: border-box;")
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(36837, 557, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5183, 127, True))
             Dim saveButton As HtmlInputButton = Me.__BuildControlbtnSave()
             parser.AddParsedSubObject(saveButton)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
@@ -437,13 +438,13 @@ Namespace ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "            "))
             Dim searchDiv As HtmlGenericControl = Me.__BuildControlDivSerach()
             parser.AddParsedSubObject(searchDiv)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(37394, 706, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5310, 334, True))
             Dim itemSearch As HtmlInputText = Me.__BuildControltxtItemSearch()
             parser.AddParsedSubObject(itemSearch)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(38100, 1437, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5644, 73, True))
             Dim itemCode As HtmlInputHidden = Me.__BuildControlhdnItemcode()
             parser.AddParsedSubObject(itemCode)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(39537, 800, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5717, 34, True))
             Dim repeaterDiv As HtmlGenericControl = Me.__BuildControldivRpt()
             parser.AddParsedSubObject(repeaterDiv)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            </td>" & vbCrLf & "                            <td style=""width: 60%; vertical-align: top;"">" & vbCrLf & "                                "))

@@ -49,6 +49,10 @@ Namespace Cylaza.Mediware.CAS.Domain
             Return GetTable("SELECT hon_inventorydecimal AS ""HON_INVENTORYDECIMAL"" FROM hospital_settings LIMIT 1")
         End Function
 
+        Public Function GetStoreCounters() As DataTable
+            Return GetTable("SELECT psc_code AS ""PSC_CODE"", psc_name AS ""PSC_NAME"" FROM store_counter ORDER BY psc_name, psc_code")
+        End Function
+
         Public Function GetStoreParams(ByVal counter As String) As DataTable
             Return GetTable("SELECT psn_grnqtydecimal AS ""PSN_GRNQTYDECIMAL"" FROM store_counter WHERE psc_code = @p0", counter)
         End Function
