@@ -20,9 +20,9 @@ Module StoreData
         Return Guid.NewGuid().ToString("N").Substring(0, 12)
     End Function
 
-    Function NewCounter() As String
+    Function NewCounter(Optional ByVal namePrefix As String = "Counter ") As String
         Dim code As String = NewKey()
-        Execute("INSERT INTO store_counter (psc_code, psc_name) VALUES (@p0, @p0)", code)
+        Execute("INSERT INTO store_counter (psc_code, psc_name) VALUES (@p0, @p1 || @p0)", code, namePrefix)
         Return code
     End Function
 
