@@ -47,7 +47,7 @@ http {
     }
 }
 CONF
-trap 'kill $(jobs -p) 2>/dev/null; exit' INT TERM EXIT
+trap 'kill $(jobs -p) 2>/dev/null; rm -rf "$run"; exit' INT TERM EXIT
 fastcgi-mono-server4 /applications=/:"$root"/ /socket=tcp:127.0.0.1:9000 &
 nginx -c "$run/nginx.conf" &
 echo "Serving http://127.0.0.1:8080/PharmacyStore/StoreReturnMarking.aspx until Ctrl+C"
