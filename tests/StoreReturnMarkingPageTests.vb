@@ -3,13 +3,17 @@ Imports System.Text.RegularExpressions
 ''' <summary>Each job of the page, through the page as the start script serves it on the test database.</summary>
 Public Class StoreReturnMarkingPageTests
 
-    ''' <summary>A session whose store counter was chosen in the master's selector.</summary>
-    Private Function OpenAt(ByVal counter As String) As PageSession
-        Dim page As New PageSession
-        page.Open()
+    ''' <summary>Chooses the counter in the master's selector, as the page's script posts it.</summary>
+    Private Sub ChangeCounter(ByVal page As PageSession, ByVal counter As String)
         page.Fields(page.Name("ddlStoreCounter")) = counter
         page.Fields(page.Name("btnCounterChange")) = counter
         page.PostBack()
+    End Sub
+
+    Private Function OpenAt(ByVal counter As String) As PageSession
+        Dim page As New PageSession
+        page.Open()
+        ChangeCounter(page, counter)
         Return page
     End Function
 
@@ -51,9 +55,7 @@ Public Class StoreReturnMarkingPageTests
 
         Dim page As PageSession = OpenAt(firstCounter)
         Assert.Contains("R" & first, page.Html)
-        page.Fields(page.Name("ddlStoreCounter")) = secondCounter
-        page.Fields(page.Name("btnCounterChange")) = secondCounter
-        page.PostBack()
+        ChangeCounter(page, secondCounter)
 
         Assert.Contains("R" & second, page.Html)
         Assert.DoesNotContain("R" & first, page.Html)
