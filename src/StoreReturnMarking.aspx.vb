@@ -6,8 +6,22 @@ Public Class PharmacyStore_StoreReturnMarking
     Inherits System.Web.UI.Page
     Dim _genFn As New GenFunction
     Dim objBLL As New Cylaza.Mediware.CAS.Domain.PharmacyStoreBLL
-    Public Shared InveDecimal As Integer
-    Public Shared QtyDecimal As Integer
+    Public Property InveDecimal As Integer
+        Get
+            Return Val(ViewState("InveDecimal"))
+        End Get
+        Set(value As Integer)
+            ViewState("InveDecimal") = value
+        End Set
+    End Property
+    Public Property QtyDecimal As Integer
+        Get
+            Return Val(ViewState("QtyDecimal"))
+        End Get
+        Set(value As Integer)
+            ViewState("QtyDecimal") = value
+        End Set
+    End Property
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not Page.IsPostBack Then
@@ -206,6 +220,8 @@ Public Class PharmacyStore_StoreReturnMarking
             chkHead.Attributes.Add("onclick", "CheckAllTest(this)")
             tcel3.Controls.Add(chkHead)
             row.Controls.Add(tcel3)
+            tblTheadMaster.Controls.Add(row)
+            tblMaster.Controls.Add(tblTheadMaster)
 
             If Not IsNothing(DtData) Then
                 If DtData.Rows.Count > 0 Then
@@ -230,7 +246,7 @@ Public Class PharmacyStore_StoreReturnMarking
                             tcelbody.Style.Add("border-top", "1px #e5e5e5 solid")
                             tcelbody.Style.Add("border-bottom", "none")
                             tcelbody.Style.Add("color", "white")
-                            tcelbody.Text = "<b>Ret# : </b>" & DtOrder.Rows(j)("SM_NO").ToString & " "
+                            tcelbody.Text = "<b>Ret# : </b>" & Server.HtmlEncode(DtOrder.Rows(j)("SM_NO").ToString) & " "
                             rowtbody.Controls.Add(tcelbody)
                             tblbodyMaster.Controls.Add(rowtbody)
 
@@ -248,23 +264,23 @@ Public Class PharmacyStore_StoreReturnMarking
 
                                     Dim tcele1 As New TableCell
                                     tcele1.Style.Add("width", "25%")
-                                    tcele1.Text = Dr("ITC_DESC").ToString
+                                    tcele1.Text = Server.HtmlEncode(Dr("ITC_DESC").ToString)
                                     row1.Controls.Add(tcele1)
 
                                     Dim tcele3 As New TableCell
                                     tcele3.Style.Add("width", "10%")
-                                    tcele3.Text = Dr("MCC_ALIAS").ToString
+                                    tcele3.Text = Server.HtmlEncode(Dr("MCC_ALIAS").ToString)
                                     row1.Controls.Add(tcele3)
 
                                     Dim tcele0 As New TableCell
                                     tcele0.Style.Add("width", "10%")
-                                    tcele0.Text = IIf(Dr("MCC_BATCHRQD") = "N", "", Dr("ITC_BATCHNO").ToString())
+                                    tcele0.Text = IIf(Dr("MCC_BATCHRQD") = "N", "", Server.HtmlEncode(Dr("ITC_BATCHNO").ToString()))
                                     row1.Controls.Add(tcele0)
 
 
                                     Dim tcele9 As New TableCell
                                     tcele9.Style.Add("width", "20%")
-                                    tcele9.Text = Dr("SUC_NAME").ToString
+                                    tcele9.Text = Server.HtmlEncode(Dr("SUC_NAME").ToString)
                                     row1.Controls.Add(tcele9)
 
                                     Dim tcele2 As New TableCell
@@ -279,7 +295,7 @@ Public Class PharmacyStore_StoreReturnMarking
                                     If Not IsDBNull(Dr("SDN_QTY")) Then
                                         tcele5.Text = FormatNumber(Dr("SDN_QTY"), QtyDecimal)
                                     Else
-                                        tcele5.Text = Math.Round(Dr("SDN_QTY"), QtyDecimal)
+                                        tcele5.Text = ""
                                     End If
 
                                     row1.Controls.Add(tcele5)
@@ -335,7 +351,7 @@ Public Class PharmacyStore_StoreReturnMarking
 
                     tblMaster.Controls.Add(tblbodyMaster)
                     plhreturns.Controls.Add(tblMaster)
-                    _genFn.RunScript(Me, "$('#chkAllTest').focus();", True)
+                    _genFn.RunScript(Me, "$('input[id$=chkAllTest]').focus();", True)
                 Else
                     chkHead.Checked = False
                     plhreturns.Controls.Clear()

@@ -87,9 +87,20 @@ Public Class StoreReturnMarkingPageTests
         AddLine(first, "AMOX")
         Dim second As String = NewReturn(counter)
         AddLine(second, "GAUZE", batchRequired:="N")
+        AddLine(second, "SYR")
+        Execute("UPDATE store_return_line SET itc_desc = 'Syrup <100 ml>', suc_name = 'Smith & Sons', sdn_qty = NULL " &
+                "WHERE smc_slno = @p0 AND it_code = 'SYR'", second)
+        Dim otherCounter As String = NewCounter()
+        Execute("UPDATE store_counter SET psn_grnqtydecimal = 0 WHERE psc_code = @p0", otherCounter)
 
-        Dim page As PageSession = LoadLinesOfAllReturns(OpenAt(counter))
+        Dim page As PageSession = OpenAt(counter)
+        OpenAt(otherCounter)
+        LoadLinesOfAllReturns(page)
 
+        Assert.Contains("<b>Supplier</b>", page.Html)
+        Assert.Contains(">4.00<", LineRow(page.Html, "AMOX"))
+        Assert.Contains("Syrup &lt;100 ml&gt;", page.Html)
+        Assert.Contains("Smith &amp; Sons", page.Html)
         Assert.Contains("<b>Ret# : </b>R" & first, page.Html)
         Assert.Contains("<b>Ret# : </b>R" & second, page.Html)
         Assert.Contains("B42", LineRow(page.Html, "AMOX"))

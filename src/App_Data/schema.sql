@@ -32,7 +32,7 @@ CREATE TABLE store_return_line (
     itc_batchno varchar(30),
     suc_name varchar(100),
     itd_expdate date,
-    sdn_qty numeric(12,3) NOT NULL,
+    sdn_qty numeric(12,3),
     itn_mrp numeric(12,2) NOT NULL,
     itc_docno varchar(30) NOT NULL,
     itd_docdt timestamp(0) NOT NULL,
