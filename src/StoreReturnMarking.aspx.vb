@@ -31,11 +31,11 @@ Public Class PharmacyStore_StoreReturnMarking
         End If
 
         LoadDetails(hidSlno.Value)
-        CheckPraram()
+        CheckParam()
 
     End Sub
 
-    Sub CheckPraram()
+    Sub CheckParam()
         Try
             Dim strParam As String = ""
             Dim store As New Cylaza.Mediware.CAS.Domain.PharmacyStoreBLL
@@ -103,7 +103,7 @@ Public Class PharmacyStore_StoreReturnMarking
             _genFn.RunScript(Me, "ShowError('Error','Failed to load list ');", True)
         Finally
         End Try
-        CheckPraram()
+        CheckParam()
     End Sub
 
     Protected Sub btnShow_ServerClick(sender As Object, e As System.EventArgs) Handles btnShow.ServerClick
@@ -310,15 +310,15 @@ Public Class PharmacyStore_StoreReturnMarking
                                     tcele7.Style.Add("width", "5%")
                                     tcele7.Style.Add("text-align", "center")
 
-                                    Dim chkChildSparlala As New HtmlInputCheckBox
-                                    chkChildSparlala.ID = "chkTest_" & count & "_" & j
-                                    chkChildSparlala.Checked = True
-                                    tcele7.Controls.Add(chkChildSparlala)
+                                    Dim chkChild As New HtmlInputCheckBox
+                                    chkChild.ID = "chkTest_" & count & "_" & j
+                                    chkChild.Checked = True
+                                    tcele7.Controls.Add(chkChild)
 
-                                    Dim HiSmcCode As New HtmlInputHidden
-                                    HiSmcCode.ID = "hidsmcslno" & count & "_" & j
-                                    HiSmcCode.Value = Dr("SMC_SLNO").ToString()
-                                    tcele7.Controls.Add(HiSmcCode)
+                                    Dim HiSmcSlno As New HtmlInputHidden
+                                    HiSmcSlno.ID = "hidsmcslno" & count & "_" & j
+                                    HiSmcSlno.Value = Dr("SMC_SLNO").ToString()
+                                    tcele7.Controls.Add(HiSmcSlno)
 
                                     Dim HiItCode As New HtmlInputHidden
                                     HiItCode.ID = "hiditcode" & count & "_" & j
@@ -383,10 +383,10 @@ Public Class PharmacyStore_StoreReturnMarking
             DtMark.Columns.Add("ItcDocType")
 
             Dim DtHead As DataTable = DirectCast(ViewState("HeaderTable"), DataTable)
-            Dim Dval As Double = Val(ViewState("TotalCount"))
+            Dim totalCount As Double = Val(ViewState("TotalCount"))
 
             For j As Integer = 0 To DtHead.Rows.Count - 1
-                For i As Integer = 1 To Dval
+                For i As Integer = 1 To totalCount
                     Dim chkChild As New HtmlInputCheckBox
                     chkChild = DirectCast(tblMaster.FindControl("chkTest_" & i & "_" & j), HtmlInputCheckBox)
                     If Not IsNothing(chkChild) Then
@@ -407,11 +407,11 @@ Public Class PharmacyStore_StoreReturnMarking
 
             If DtMark.Rows.Count > 0 Then
                 Dim Dv As DataView = New DataView(DtMark)
-                Dim MatchFound As DataTable = Dv.ToTable(True, "SmcSlno", "ItCode", "ItcDocNo", "ItdDocdt", "ItcDocType")
-                Dim bityatst As Boolean
-                bityatst = objBLL.UpdateStoreDetails(MatchFound)
+                Dim DtMarkDistinct As DataTable = Dv.ToTable(True, "SmcSlno", "ItCode", "ItcDocNo", "ItdDocdt", "ItcDocType")
+                Dim isSaved As Boolean
+                isSaved = objBLL.UpdateStoreDetails(DtMarkDistinct)
 
-                If bityatst Then
+                If isSaved Then
                     _genFn.RunScript(Me, "ShowError('Info','Data saved successfully ');", True)
 
                     FillRepeaterAndDetails()
