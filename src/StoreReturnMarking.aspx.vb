@@ -37,13 +37,10 @@ Public Class PharmacyStore_StoreReturnMarking
 
     Sub CheckParam()
         Try
-            Dim strParam As String = ""
-            Dim store As New Cylaza.Mediware.CAS.Domain.PharmacyStoreBLL
             Dim settingsBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
             Dim settings = settingsBLL.GetHospitalSettings()
-            strParam = If(settings.CentralStore = True, "Y", "N")
 
-            If strParam = "Y" Then
+            If settings.CentralStore Then
                 _genFn.RunScript(Me, "$('.checkParam').show();", True)
             Else
                 _genFn.RunScript(Me, "$('.checkParam').hide();", True)
@@ -70,8 +67,7 @@ Public Class PharmacyStore_StoreReturnMarking
 
     Private Sub FillRepeaterAndDetails()
         Try
-            Dim DtData As New DataTable
-            DtData = objBLL.GetStoreReturnMasterDetails(Session("StoreCounter"), Me.hdnItemcode.Value.Trim())
+            Dim DtData As DataTable = objBLL.GetStoreReturnMasterDetails(Session("StoreCounter"), Me.hdnItemcode.Value.Trim())
             If DtData.Rows.Count > 0 Then
                 Me.rptReturns.DataSource = DtData
                 Me.rptReturns.DataBind()
@@ -87,21 +83,18 @@ Public Class PharmacyStore_StoreReturnMarking
                 _genFn.RunScript(Me, "CheckBoxValueCheckedCheck(); $('input[id*=btnSave]').attr('disabled','disabled')", True)
             End If
 
-            Dim objInvobll As New Cylaza.Mediware.CAS.Domain.PharmacyStoreBLL
             Dim dtInve As DataTable
-            dtInve = objInvobll.GetInventorySettingsForHospital
+            dtInve = objBLL.GetInventorySettingsForHospital
             InveDecimal = dtInve.Rows(0)("HON_INVENTORYDECIMAL")
 
-            Dim objStoBLL As New Cylaza.Mediware.CAS.Domain.PharmacyStoreBLL
             Dim dtStoreSettings As DataTable
-            dtStoreSettings = objStoBLL.GetStoreParams(Session("StoreCounter"))
+            dtStoreSettings = objBLL.GetStoreParams(Session("StoreCounter"))
             QtyDecimal = dtStoreSettings(0)("PSN_GRNQTYDECIMAL")
 
 
         Catch ex As Exception
             _genFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             _genFn.RunScript(Me, "ShowError('Error','Failed to load list ');", True)
-        Finally
         End Try
         CheckParam()
     End Sub
@@ -135,9 +128,8 @@ Public Class PharmacyStore_StoreReturnMarking
             LoadDiv.Visible = True
             Dim strSMNo As String = ""
             If SlNo <> "" Then
-                Dim objbll As New Cylaza.Mediware.CAS.Domain.PharmacyStoreBLL
                 Dim DtData As DataTable
-                DtData = objbll.GetStoreReturnDetails(Session("StoreCounter"), SlNo)
+                DtData = objBLL.GetStoreReturnDetails(Session("StoreCounter"), SlNo)
                 If Not IsNothing(DtData) Then
                     DrawDetails(DtData)
                 End If
@@ -368,8 +360,7 @@ Public Class PharmacyStore_StoreReturnMarking
 
     Protected Sub btnSave_ServerClick(sender As Object, e As System.EventArgs) Handles btnSave.ServerClick
         Try
-            Dim tblMaster As New HtmlGenericControl("table")
-            tblMaster = DirectCast(plhreturns.FindControl("tblMasterItems"), HtmlGenericControl)
+            Dim tblMaster As HtmlGenericControl = DirectCast(plhreturns.FindControl("tblMasterItems"), HtmlGenericControl)
             If IsNothing(tblMaster) Then
                 _genFn.RunScript(Me, "ShowError('Warning','Select an item to mark');", False)
                 Exit Sub
@@ -387,8 +378,7 @@ Public Class PharmacyStore_StoreReturnMarking
 
             For j As Integer = 0 To DtHead.Rows.Count - 1
                 For i As Integer = 1 To totalCount
-                    Dim chkChild As New HtmlInputCheckBox
-                    chkChild = DirectCast(tblMaster.FindControl("chkTest_" & i & "_" & j), HtmlInputCheckBox)
+                    Dim chkChild As HtmlInputCheckBox = DirectCast(tblMaster.FindControl("chkTest_" & i & "_" & j), HtmlInputCheckBox)
                     If Not IsNothing(chkChild) Then
                         If chkChild.Checked = True Then
                             Dim drNew As DataRow
