@@ -211,11 +211,11 @@ Namespace ASP
             ctrl.SetStaticString(8, vbCrLf & "                                                </td>" & vbCrLf & "                                                <td style=""width: 10%;white-space: nowrap;"" title='")
             ctrl.SetStaticString(9, "'>" & vbCrLf & "                                                    <span  style=""max-width:60px;""class=""spnPatientName""> ")
             ctrl.SetStaticString(10, "</span>" & vbCrLf & "                                                </td>" & vbCrLf & "                                                <td style=""width: 6%; text-align: center;"">" & vbCrLf & "                                                    ")
-            AddHandler ctrl.DataBinding, AddressOf Me.__DataBind__control6
+            AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control6
             Return ctrl
         End Function
 
-        Public Sub __DataBind__control6(ByVal sender As Object, ByVal e As EventArgs)
+        Public Sub __DataBinding__control6(ByVal sender As Object, ByVal e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim Container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             target.SetDataBoundString(0, Convert.ToString(Container.ItemIndex + 1, CultureInfo.CurrentCulture))
